@@ -144,8 +144,8 @@ Partial Public Class Form1
         ' The .chart and .grid files are reread on every query, so Mapname must already be set.
         Call TerrianGenData()
         ' 1-based cell of the pixel. For xc >= 0, xr_a stays in 0..dxGrid-1, so tx is in [0,1).
-        ' Example: dxGrid=75, xc=160 gives i=3, xr_a=10, tx≈0.13. The point must leave i+1 and j+1
-        ' within Depth's bounds, or the lookup throws.
+        ' Example: dxGrid=75, xc=160 gives i=3, xr_a=10, tx≈0.13. r1 runs along x on row j, r2
+        ' along x on row j+1, and ty blends the two.
         i = xc \ dxGrid + 1
         j = yc \ dyGrid + 1
         xr_a = xc - (i - 1) * dxGrid
@@ -154,7 +154,7 @@ Partial Public Class Form1
         ty = yr_a / dyGrid
 
         If xr_a >= 0 Then
-            r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
+            r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
         End If
 
         If xr_a < 0 Then
@@ -162,7 +162,7 @@ Partial Public Class Form1
         End If
 
         If yr_a >= 0 Then
-            r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+            r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
         End If
 
         If yr_a < 0 Then
@@ -187,7 +187,7 @@ Partial Public Class Form1
         ty = yr_a / dyGrid
 
         If xr_a >= 0 Then
-            r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
+            r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
         End If
 
         If xr_a < 0 Then
@@ -195,7 +195,7 @@ Partial Public Class Form1
         End If
 
         If yr_a >= 0 Then
-            r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+            r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
         End If
 
         If yr_a < 0 Then
@@ -232,7 +232,7 @@ Partial Public Class Form1
         ty = yr_a / dyGrid
 
         If xr_a >= 0 Then
-            r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
+            r1 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
         End If
 
         If xr_a < 0 Then
@@ -240,7 +240,7 @@ Partial Public Class Form1
         End If
 
         If yr_a >= 0 Then
-            r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+            r2 = Depth(i, j + 1) + tx * (Depth(i + 1, j + 1) - Depth(i, j + 1))
         End If
 
         If yr_a < 0 Then
@@ -334,8 +334,9 @@ Partial Public Class Form1
         ' Recomputed so that NxGrid-1 steps span crtx after the rounding above.
         dxGrid = crtx / (NxGrid - 1)
 
-        ' Indices run from 0 to NxGrid, but only 1-based entries are filled.
-        ReDim Depth(NxGrid, NyGrid)
+        ' Only 1-based entries up to NxGrid, NyGrid are filled; the extra row and column let a
+        ' point on the far edge find a neighbour, which weighs nothing there.
+        ReDim Depth(NxGrid + 1, NyGrid + 1)
 
         fname2 = Mapname & ".grid"
         FileOpen(2, fname2, OpenMode.Input)
