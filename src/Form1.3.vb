@@ -127,7 +127,9 @@ Partial Public Class Form1
                 End If
 
                 '和Layout Region line判斷 若輸入Em中的X、Y值，要再加寬一個Cell，才可判斷到
-                tmp1 = 1
+                ' tmp1 counts the inner layout lines around the node: one whose edges all miss
+                ' the test holds it, and an edge that fires clears that line.
+                tmp1 = layoutline - 1
                 If layoutline > 1 Then
                     For kk = 2 To layoutline
                         For k = 1 To layout_dki(kk) - 1
@@ -136,8 +138,8 @@ Partial Public Class Form1
                             xtmp2 = x_layout(kk, k + 1)
                             ytmp2 = y_layout(kk, k + 1)
                             If (ytmp1 - ppy) * (xtmp2 - ppx) <= (xtmp1 - ppx) * (ytmp2 - ppy) Then
-                                tmp1 = 0
-                                ' Leaves only the k loop; kk keeps going, but tmp1 stays 0.
+                                tmp1 -= 1
+                                ' Leaves only the k loop, so the next inner line is tested.
                                 Exit For
                             End If
                         Next k
@@ -160,7 +162,7 @@ Partial Public Class Form1
 Next_kk:
 
                 ' A node is kept only at zero or negative depth, clear of every outline point,
-                ' inside outline 1, and with tmp1 = 0 from the layout test.
+                ' inside outline 1, and inside no inner layout line (tmp1 = 0).
                 If ppz <= 0 And check = 1 And tmp = 1 And tmp1 = 0 Then
                     jnode += 1
                     brush.Color = Color.Blue
