@@ -329,9 +329,9 @@ Partial Public Class Form1
 
     Private Sub Node_plot_Click(sender As Object, e As EventArgs) Handles Node_plot.Click
         NodeGenData()
-        boundtotalN = outerboundN + innerboundtotalN
+        boundtotalN = outerboundN + innboundtotalN
         tb_outboundN.Text = outerboundN
-        tb_innboundtotalN.Text = innerboundtotalN
+        tb_innboundtotalN.Text = innboundtotalN
         tb_point.Text = pointN
         tb_innerNodeN.Text = innerNodeN
 
