@@ -170,11 +170,11 @@ Partial Public Class Form1
         End If
 
         ' Format rounds the blend to two decimals before it is stored back as a number.
-        depth_xy = Format(r1 + ty * (r2 - r1), "###.##")
+        depth_xy = Format(r1 + ty * (r2 - r1), "##0.##")
 
         tb_x.Text = Format(xc, "###0")
         tb_y.Text = Format(yc, "###0")
-        tb_z.Text = Format(depth_xy, "###.##")
+        tb_z.Text = Format(depth_xy, "##0.##")
     End Sub
 
     Private Sub AnyDepth_1(xc As Integer, yc As Integer)
@@ -202,7 +202,7 @@ Partial Public Class Form1
             r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
         End If
 
-        depth_xy = Format(r1 + ty * (r2 - r1), "###.##")
+        depth_xy = Format(r1 + ty * (r2 - r1), "##0.##")
 
         brush.Color = Color.Red
         myfont = New Font("Century", 10, FontStyle.Italic)
@@ -211,7 +211,7 @@ Partial Public Class Form1
         myfont = New Font("Century", 10, FontStyle.Italic)
         tb_x.Text = Format(xc, "###0")
         tb_y.Text = Format(yc, "###0")
-        tb_z.Text = Format(depth_xy, "###.##")
+        tb_z.Text = Format(depth_xy, "##0.##")
     End Sub
 
     Private Sub AnyDepth(xc As Integer, yc As Integer)
@@ -247,7 +247,7 @@ Partial Public Class Form1
             r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
         End If
 
-        depth_xy = Format(r1 + ty * (r2 - r1), "###.##")
+        depth_xy = Format(r1 + ty * (r2 - r1), "##0.##")
 
         brush.Color = Color.Red
         myfont = New Font("Century", 10, FontStyle.Italic)
@@ -257,7 +257,7 @@ Partial Public Class Form1
         brush.Color = Color.Blue
         tb_x.Text = Format(xc, "###0")
         tb_y.Text = Format(yc, "###0")
-        tb_z.Text = Format(depth_xy, "###.##")
+        tb_z.Text = Format(depth_xy, "##0.##")
     End Sub
 
     ''' <summary>

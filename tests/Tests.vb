@@ -126,6 +126,8 @@ Module Tests
         MouseDown(f, MouseButtons.Left, 260, 130)
         ' The sample's depth is x / 40 - 20 - y / 200, which bilinear interpolation gives exactly.
         Check(f.depth_xy = -14.15 And Text(f, "tb_z") = "-14.15", "depth -14.15 at (260, 130), got " & f.depth_xy)
+        MouseDown(f, MouseButtons.Left, 820, 100)
+        Check(f.depth_xy = 0 And Text(f, "tb_z") = "0", "depth 0 at (820, 100), got " & Text(f, "tb_z"))
     End Sub
 
     Sub BoundaryNodes_SeaBed_CountsFilesAndFarEdgeDepths()
