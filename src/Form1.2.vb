@@ -364,7 +364,7 @@ Partial Public Class Form1
         brush.Color = Color.Black
         '------內邊界節點產生-------------------------
         '-----內邊界節點與點段資料-----
-        If nin = 0 Then innboundtotalN = 0
+        If nin = 0 Then innboundtotalN = 0 : innerboundtotalN = 0
         If nin > 0 Then '有數内邊界
             tmp = 0
             For i = 1 To nin

@@ -142,6 +142,13 @@ Module Tests
               "the far edge row at the grid's depths, got " & outer(35) & " " & outer(33) & " " & outer(29))
         Dim inner = File.ReadAllLines("八斗子離岸堤/八斗子_1.innerBound_bed")
         Check(inner(0) = "4,innerboundN(1)" And inner(3) = "420,480,-11.9,1,3", "the breakwater's 4 points")
+
+        ' The same form, then a map with no inner boundary: the earlier inner total is not kept.
+        ChartLines("2,layoutline" & vbLf & "7,layout 1" & vbLf & "5,layout 2" & vbLf & "2,quaydepthline" & vbLf & "7,quaydepth 1" & vbLf & "4,quaydepth 2",
+                   "1,layoutline" & vbLf & "7,layout 1" & vbLf & "1,quaydepthline" & vbLf & "7,quaydepth 1")
+        Click(f, "Eenter")
+        Click(f, "BoundaryNode", "0")
+        Check(f.boundtotalN = 37 And Text(f, "tb_innboundtotalN") = "0", "no inner boundary nodes, got " & Text(f, "tb_innboundtotalN"))
     End Sub
 
     Sub InnerGrid_DropsNodesInsideBreakwatersAndOutsideCoast()
