@@ -62,11 +62,11 @@ Module Tests
         Return f
     End Function
 
-    ' 確認, 選定 with Ny 13 and the given mode (1 surface, 2 sea bed), then 3.地形繪圖.
-    Function Prepared(mode As String) As NodeGen.Form1
+    ' 確認, 選定 with Ny (13 unless given) and the given mode (1 surface, 2 sea bed), then 3.地形繪圖.
+    Function Prepared(mode As String, Optional ny As String = "13") As NodeGen.Form1
         Dim f = NewForm()
         Click(f, "Eenter")
-        f.Controls("tb_Ny").Text = "13"
+        f.Controls("tb_Ny").Text = ny
         Click(f, "Bt_SurfaceOrBed", mode)
         Click(f, "Plot", "1", "1")
         Return f
@@ -157,6 +157,13 @@ Module Tests
         Check(Not Kept(f, 375, 400) And Not Kept(f, 750, 300), "nodes inside the breakwater and past the coast dropped")
         Check(Kept(f, 75, 300) And Kept(f, 525, 150), "nodes in open water kept")
         Check(Text(f, "tb_innerNodeN") = CStr(f.innerNodeN) And f.innerNodeN > 60, "the count shown")
+        f.Close()
+
+        ' Sea bed with Ny 9: the node at (562, 450) lies inside a grid cell, at x / 40 - 20 - y / 200.
+        f = Prepared("2", "9")
+        Click(f, "Innnode", "0")
+        Check(Enumerable.Range(1, f.innerNodeN).Any(Function(k) f.x_innNode(k) = 562 And f.y_innNode(k) = 450 And f.z_innNode(k) = -8.2),
+              "the node at (562, 450) at depth -8.2")
         f.Close()
 
         ChartLines("2,layoutline" & vbLf & "7,layout 1" & vbLf & "5,layout 2", "1,layoutline" & vbLf & "7,layout 1")
