@@ -253,37 +253,38 @@ Partial Public Class Form1
             Next i
         End If
 
-        If SurfaceOrBed = 1 Then
-            fname2 = Mapname & ".innerNode_surface"
-        End If
-        If SurfaceOrBed = 2 Then
-            fname2 = Mapname & ".innerNode_bed"
-        End If
-        FileOpen(2, fname2, OpenMode.Input)
-        ' There is no count guard here, so the .innerNode file is opened even when innerNodeN is 0
-        ' and must exist.
-        For j = 1 To innerNodeN
-            str = LineInput(2)
-            substr = Split(str, ",")
-            x_innNode(j) = Val(substr(0))
-            y_innNode(j) = Val(substr(1))
-            z_innNode(j) = Val(substr(2))
-        Next j
-        FileClose(2)
+        ' 4.節點存檔 writes the .innerNode files only when there are interior nodes.
+        If innerNodeN <> 0 Then
+            If SurfaceOrBed = 1 Then
+                fname2 = Mapname & ".innerNode_surface"
+            End If
+            If SurfaceOrBed = 2 Then
+                fname2 = Mapname & ".innerNode_bed"
+            End If
+            FileOpen(2, fname2, OpenMode.Input)
+            For j = 1 To innerNodeN
+                str = LineInput(2)
+                substr = Split(str, ",")
+                x_innNode(j) = Val(substr(0))
+                y_innNode(j) = Val(substr(1))
+                z_innNode(j) = Val(substr(2))
+            Next j
+            FileClose(2)
 
-        If SurfaceOrBed = 1 Then
-            fname2 = Mapname & ".innerNode_No_surface"
+            If SurfaceOrBed = 1 Then
+                fname2 = Mapname & ".innerNode_No_surface"
+            End If
+            If SurfaceOrBed = 2 Then
+                fname2 = Mapname & ".innerNode_No_bed"
+            End If
+            FileOpen(2, fname2, OpenMode.Input)
+            For i = 1 To innerNodeN
+                str = LineInput(2)
+                substr = Split(str, ",")
+                innerNodeNo(i) = Val(substr(0))
+            Next i
+            FileClose(2)
         End If
-        If SurfaceOrBed = 2 Then
-            fname2 = Mapname & ".innerNode_No_bed"
-        End If
-        FileOpen(2, fname2, OpenMode.Input)
-        For i = 1 To innerNodeN
-            str = LineInput(2)
-            substr = Split(str, ",")
-            innerNodeNo(i) = Val(substr(0))
-        Next i
-        FileClose(2)
 
         If pointN <> 0 Then
             If SurfaceOrBed = 1 Then

@@ -216,6 +216,15 @@ Module Tests
         Click(f, "Node_plot", "1")
         Check(Text(f, "tb_innboundtotalN") = "4" And f.boundtotalN = 41, "4 inner boundary nodes, 41 in all")
         Check(Text(f, "tb_outboundN") = "37" And f.innerNodeNo(1) = 42, "interior nodes numbered from 42")
+
+        ' Saved with no interior nodes, which writes no .innerNode files, the nodes still replot.
+        File.Delete("八斗子離岸堤/八斗子.innerNode_bed")
+        File.Delete("八斗子離岸堤/八斗子.innerNode_No_bed")
+        Click(f, "Eenter")
+        Click(f, "BoundaryNode", "0")
+        Click(f, "NodeSave")
+        Click(f, "Node_plot", "0")
+        Check(Text(f, "tb_innerNodeN") = "0" And f.boundtotalN = 41, "41 boundary nodes and no interior node")
     End Sub
 
     Sub RightClick_MarksNextLeftClickOnly()
