@@ -297,7 +297,7 @@ Partial Public Class Form1
         For ii = pseudoN4 To 1 Step -1
             ' The loop runs from pseudoN4 down to 1 so that x(tmp + 2) is already set when ii = 1
             ' takes its midpoint. Node tmp + 1 ends up nearest the quay, and numbers rise as x
-            ' falls back toward dx. When pseudoN4 is 1, this loop never fills x(tmp + 2).
+            ' falls back toward dx. When pseudoN4 is 1, the neighbour is the corner node 1.
             x(ii + tmp) = dx * (pseudoN4 - ii + 1) 'dx = InputBox後定義的步階
             y(ii + tmp) = crty
             If SurfaceOrBed = 1 Then
@@ -313,12 +313,12 @@ Partial Public Class Form1
                 z(ii + tmp) = depth_xy
             End If
             If ii = 1 Then
-                x(tmp + 1) = (x(tmp + 2) + x(tmp)) / 2
+                x(tmp + 1) = (If(pseudoN4 = 1, x(1), x(tmp + 2)) + x(tmp)) / 2
                 If SurfaceOrBed = 1 Then
                     z(tmp + 1) = 0
                 End If
                 If SurfaceOrBed = 2 Then
-                    z(tmp + 1) = (z(tmp + 2) + z(tmp)) / 2
+                    z(tmp + 1) = (If(pseudoN4 = 1, z(1), z(tmp + 2)) + z(tmp)) / 2
                 End If
             End If
             ppx = (x(ii + tmp))
