@@ -202,28 +202,31 @@ Partial Public Class Form1
         harborN3 = quaydepth_dki(1)
         fname8 = Mapname + "_1.quaydepth"
         FileOpen(2, fname8, OpenMode.Input)
-        For dki = 1 To harborN3
-            str = LineInput(2)
-            substr = Split(str, ",")
-            x_quaydepth(1, dki) = Val(substr(0))
-            y_quaydepth(1, dki) = Val(substr(1))
-            If SurfaceOrBed = 1 Then
-                z_quaydepth(1, dki) = 0
-            End If
-            If SurfaceOrBed = 2 Then
-                z_quaydepth(1, dki) = Val(substr(2))
-            End If
-            If dki = 1 Then
-                ' The first and last quay points are pinned to y = 0 and y = crty so the coast
-                ' line meets both edge rows. The file must hold at least harborN3 lines, or
-                ' LineInput fails at end of file.
-                y_quaydepth(1, 1) = 0
-            End If
-            If dki = harborN3 Then
-                y_quaydepth(1, harborN3) = crty
-            End If
-        Next
-        FileClose(2)
+        Try
+            For dki = 1 To harborN3
+                str = LineInput(2)
+                substr = Split(str, ",")
+                x_quaydepth(1, dki) = Val(substr(0))
+                y_quaydepth(1, dki) = Val(substr(1))
+                If SurfaceOrBed = 1 Then
+                    z_quaydepth(1, dki) = 0
+                End If
+                If SurfaceOrBed = 2 Then
+                    z_quaydepth(1, dki) = Val(substr(2))
+                End If
+                If dki = 1 Then
+                    ' The first and last quay points are pinned to y = 0 and y = crty so the coast
+                    ' line meets both edge rows. The file must hold at least harborN3 lines, or
+                    ' LineInput fails at end of file.
+                    y_quaydepth(1, 1) = 0
+                End If
+                If dki = harborN3 Then
+                    y_quaydepth(1, harborN3) = crty
+                End If
+            Next
+        Finally
+            FileClose(2)
+        End Try
         '-------------
         shift1_x = x_quaydepth(1, 1)
         brush.Color = Color.Blue
@@ -375,36 +378,39 @@ Partial Public Class Form1
                 ' Inner boundary i is read from file i + 1 with quaydepth_dki(i + 1) points,
                 ' because entry 1 is the coast line. Node numbers continue after outerboundN. dki
                 ' must stay within MaxcounterN to fit innerboundNo.
-                For dki = 1 To quaydepth_dki(i + 1)
-                    j = tmp + dki
-                    str = LineInput(2)
-                    substr = Split(str, ",")
-                    x(outerboundN + j) = Val(substr(0))
-                    y(outerboundN + j) = Val(substr(1))
-                    If SurfaceOrBed = 1 Then
-                        z(outerboundN + j) = 0
-                    End If
-                    If SurfaceOrBed = 2 Then
-                        z(outerboundN + j) = Val(substr(2))
-                    End If
-                    x_innBound(i, dki) = Val(substr(0))
-                    y_innBound(i, dki) = Val(substr(1))
-                    If SurfaceOrBed = 1 Then
-                        z_innBound(i, dki) = 0
-                    End If
-                    If SurfaceOrBed = 2 Then
-                        z_innBound(i, dki) = Val(substr(2))
-                    End If
-                    ppx = x(outerboundN + j)
-                    ppy = y(outerboundN + j)
-                    g.FillEllipse(brush, ppx, ppy, dot, dot)
-                    If plotYN = 1 Then
-                        g.DrawString(CStr(outerboundN + j), myfont, brush, CInt(ppx), CInt(ppy))
-                    End If
-                    innerboundNo(i, dki) = outerboundN + j
-                Next dki
-                tmp += +quaydepth_dki(i + 1)
-                FileClose(2)
+                Try
+                    For dki = 1 To quaydepth_dki(i + 1)
+                        j = tmp + dki
+                        str = LineInput(2)
+                        substr = Split(str, ",")
+                        x(outerboundN + j) = Val(substr(0))
+                        y(outerboundN + j) = Val(substr(1))
+                        If SurfaceOrBed = 1 Then
+                            z(outerboundN + j) = 0
+                        End If
+                        If SurfaceOrBed = 2 Then
+                            z(outerboundN + j) = Val(substr(2))
+                        End If
+                        x_innBound(i, dki) = Val(substr(0))
+                        y_innBound(i, dki) = Val(substr(1))
+                        If SurfaceOrBed = 1 Then
+                            z_innBound(i, dki) = 0
+                        End If
+                        If SurfaceOrBed = 2 Then
+                            z_innBound(i, dki) = Val(substr(2))
+                        End If
+                        ppx = x(outerboundN + j)
+                        ppy = y(outerboundN + j)
+                        g.FillEllipse(brush, ppx, ppy, dot, dot)
+                        If plotYN = 1 Then
+                            g.DrawString(CStr(outerboundN + j), myfont, brush, CInt(ppx), CInt(ppy))
+                        End If
+                        innerboundNo(i, dki) = outerboundN + j
+                    Next dki
+                    tmp += +quaydepth_dki(i + 1)
+                Finally
+                    FileClose(2)
+                End Try
             Next i
             ' j holds the last running offset, which equals the total of inner points read.
             innerboundtotalN = j

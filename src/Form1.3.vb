@@ -16,46 +16,52 @@ Partial Public Class Form1
         FileOpen(2, fname8, OpenMode.Input)
         ' quaydepth_dki sets how many lines are read; the file needs at least that many. z is read
         ' only when SurfaceOrBed = 2.
-        For dki = 1 To quaydepth_dki(1)
-            str = LineInput(2)              '循序輸入寫入str
-            substr = Split(str, ",")
-            x_quaydepth(1, dki) = Val(substr(0))
-            y_quaydepth(1, dki) = Val(substr(1))
-            If SurfaceOrBed = 1 Then
-                z_quaydepth(1, dki) = 0
-            End If
-            If SurfaceOrBed = 2 Then
-                z_quaydepth(1, dki) = Val(substr(2))
-            End If
-            ' Outline 1 is stretched from y = 0 to y = crty so it spans the full drawing height
-            ' and the crossing count closes at the top and bottom edges.
-            If dki = 1 Then
-                y_quaydepth(1, 1) = 0
-            End If
-            If dki = quaydepth_dki(1) Then
-                y_quaydepth(1, quaydepth_dki(1)) = crty
-            End If
-        Next dki
-        FileClose(2)
+        Try
+            For dki = 1 To quaydepth_dki(1)
+                str = LineInput(2)              '循序輸入寫入str
+                substr = Split(str, ",")
+                x_quaydepth(1, dki) = Val(substr(0))
+                y_quaydepth(1, dki) = Val(substr(1))
+                If SurfaceOrBed = 1 Then
+                    z_quaydepth(1, dki) = 0
+                End If
+                If SurfaceOrBed = 2 Then
+                    z_quaydepth(1, dki) = Val(substr(2))
+                End If
+                ' Outline 1 is stretched from y = 0 to y = crty so it spans the full drawing height
+                ' and the crossing count closes at the top and bottom edges.
+                If dki = 1 Then
+                    y_quaydepth(1, 1) = 0
+                End If
+                If dki = quaydepth_dki(1) Then
+                    y_quaydepth(1, quaydepth_dki(1)) = crty
+                End If
+            Next dki
+        Finally
+            FileClose(2)
+        End Try
         If quaydepthline > 1 Then
             For i = 2 To quaydepthline
                 ' Integer to text, giving names like Mapname_2.quaydepth.
                 str = i
                 fname8 = Mapname & "_" & str & ".quaydepth"   'filename直接給變數(先前的須變數字)
                 FileOpen(2, fname8, OpenMode.Input)
-                For dki = 1 To quaydepth_dki(i)
-                    str = LineInput(2)              '循序輸入寫入str
-                    substr = Split(str, ",")
-                    x_quaydepth(i, dki) = Val(substr(0))
-                    y_quaydepth(i, dki) = Val(substr(1))
-                    If SurfaceOrBed = 1 Then
-                        z_quaydepth(i, dki) = 0
-                    End If
-                    If SurfaceOrBed = 2 Then
-                        z_quaydepth(i, dki) = Val(substr(2))
-                    End If
-                Next dki
-                FileClose(2)
+                Try
+                    For dki = 1 To quaydepth_dki(i)
+                        str = LineInput(2)              '循序輸入寫入str
+                        substr = Split(str, ",")
+                        x_quaydepth(i, dki) = Val(substr(0))
+                        y_quaydepth(i, dki) = Val(substr(1))
+                        If SurfaceOrBed = 1 Then
+                            z_quaydepth(i, dki) = 0
+                        End If
+                        If SurfaceOrBed = 2 Then
+                            z_quaydepth(i, dki) = Val(substr(2))
+                        End If
+                    Next dki
+                Finally
+                    FileClose(2)
+                End Try
             Next i
         End If
 
