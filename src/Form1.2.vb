@@ -10,7 +10,9 @@ Partial Public Class Form1
 
     Private Sub Eenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Eenter.Click
         Dim imageFile As String = Fname.Text
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = Image.FromFile(imageFile)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         Mapname = Map.Text
         Dirname = Folder.Text

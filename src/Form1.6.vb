@@ -3,7 +3,9 @@ Partial Public Class Form1
 
     Private Sub MapPlot_Click(sender As Object, e As EventArgs) Handles Plot.Click
         FileName = Fname.Text
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = Image.FromFile(FileName)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Mapname = Map.Text
         ' Must run before the drawing below, because it sets crtx, crty, the line counts and the
         ' per-line point counts.
