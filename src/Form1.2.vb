@@ -113,7 +113,7 @@ Partial Public Class Form1
             If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then Exit Sub
         End If
         ' A blank answer kept by choosing No leaves SurfaceOrBed at 0, so neither the surface nor
-        ' the bed branch runs, here or in node generation.
+        ' the bed branch runs here, and 1.內外邊界節點 and 4.節點存檔 write nothing.
         SurfaceOrBed = Val(str)
         Ny = Integer.Parse(tb_Ny.Text)
         dy = crty / (Ny - 1)
@@ -170,6 +170,8 @@ Partial Public Class Form1
         Dim shift1_x As Double
         Dim shift2_x As Double
 
+        ' Output files are named only for the water surface (1) or the sea bed (2).
+        If SurfaceOrBed <> 1 And SurfaceOrBed <> 2 Then Exit Sub
         TerrianGenData()
         dot = 4
         pen.Color = Color.Black

@@ -5,6 +5,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub NodeSave_Click(sender As Object, e As EventArgs) Handles NodeSave.Click
+        ' Output files are named only for the water surface (1) or the sea bed (2).
+        If SurfaceOrBed <> 1 And SurfaceOrBed <> 2 Then Exit Sub
         procedure = 6
         totalN = outerboundN + innboundtotalN + innerNodeN + pointN
         tb_command.Text = "內外邊界全部及內部節點存檔"

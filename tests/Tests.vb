@@ -203,6 +203,14 @@ Module Tests
         Check(lines(0) = "1,NIN" And lines(1) = "37,outerboundN" And lines(2) = "4,innboundtotalN", "boundary counts")
         Check(lines(3) = f.innerNodeN & ",innerNodeN" And lines(4) = "0,pointN" And lines(10) = "13,Ny", "node counts")
         Check(lines(11) = "4,quaydepth_dki(2)" And lines.Length = 12 + 41 + f.innerNodeN + 41 + f.innerNodeN, "the sections")
+        f.Close()
+
+        ' With no mode chosen at 選定, 1.內外邊界節點 and 4.節點存檔 write nothing, and the map's .grid stays.
+        f = NewForm()
+        Click(f, "Eenter")
+        Click(f, "BoundaryNode")
+        Click(f, "NodeSave")
+        Check(File.ReadAllLines("八斗子離岸堤/八斗子.grid").Length = 169, "the .grid's 169 lines kept")
     End Sub
 
     Sub NodePlot_AfterRestart_ShowsSavedInnerBoundaryCount()
