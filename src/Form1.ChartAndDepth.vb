@@ -77,10 +77,10 @@ Partial Public Class Form1
                 FileClose(2)
                 ' Joins consecutive points; a count below 2 draws nothing.
                 For dki = 2 To layout_dki(i)
-                    ix1 = CInt(x_layout(i, dki - 1))
-                    iy1 = CInt(y_layout(i, dki - 1))
-                    ix2 = CInt(x_layout(i, dki))
-                    iy2 = CInt(y_layout(i, dki))
+                    ix1 = x_layout(i, dki - 1)
+                    iy1 = y_layout(i, dki - 1)
+                    ix2 = x_layout(i, dki)
+                    iy2 = y_layout(i, dki)
                     g.DrawLine(pen, ix1, iy1, ix2, iy2)
                 Next dki
             Next i
@@ -104,8 +104,8 @@ Partial Public Class Form1
 
                     ' Keeps the raw text of the depth field for the label.
                     D = substr(2)
-                    xc = CInt(x_contour(i, dki))
-                    yc = CInt(y_contour(i, dki))
+                    xc = x_contour(i, dki)
+                    yc = y_contour(i, dki)
                     dep = z_contour(i, dki)
 
                     ' The contour number is drawn at point 2 and its depth at point 10, so a
@@ -124,10 +124,10 @@ Partial Public Class Form1
                 Next dki
                 FileClose(2)
                 For dki = 2 To contour_dki(i)
-                    ix1 = CInt(x_contour(i, dki - 1))
-                    iy1 = CInt(y_contour(i, dki - 1))
-                    ix2 = CInt(x_contour(i, dki))
-                    iy2 = CInt(y_contour(i, dki))
+                    ix1 = x_contour(i, dki - 1)
+                    iy1 = y_contour(i, dki - 1)
+                    ix2 = x_contour(i, dki)
+                    iy2 = y_contour(i, dki)
                     g.DrawLine(pen, ix1, iy1, ix2, iy2)
                 Next dki
             Next i

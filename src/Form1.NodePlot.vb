@@ -215,10 +215,10 @@ Partial Public Class Form1
                 ' reads Mapname_2.innerBound_surface.
                 str = CStr(i)
                 If SurfaceOrBed = 1 Then
-                    fname2 = Mapname & "_" & CStr(str) & ".innerBound_surface"
+                    fname2 = Mapname & "_" & str & ".innerBound_surface"
                 End If
                 If SurfaceOrBed = 2 Then
-                    fname2 = Mapname & "_" & CStr(str) & ".innerBound_bed"
+                    fname2 = Mapname & "_" & str & ".innerBound_bed"
                 End If
                 FileOpen(2, fname2, OpenMode.Input)
                 For dki = 1 To quaydepth_dki(i + 1)
@@ -237,10 +237,10 @@ Partial Public Class Form1
                 str = CStr(i)
 
                 If SurfaceOrBed = 1 Then
-                    fname3 = Mapname & "_" & CStr(str) & ".innerBound_No_surface"
+                    fname3 = Mapname & "_" & str & ".innerBound_No_surface"
                 End If
                 If SurfaceOrBed = 2 Then
-                    fname3 = Mapname & "_" & CStr(str) & ".innerBound_No_bed"
+                    fname3 = Mapname & "_" & str & ".innerBound_No_bed"
                 End If
 
                 FileOpen(3, fname3, OpenMode.Input)

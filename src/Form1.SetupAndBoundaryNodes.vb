@@ -198,7 +198,7 @@ Partial Public Class Form1
             ppy = (y(i))
             g.FillEllipse(brush, ppx, ppy, dot, dot)
             If plotYN = 1 Then
-                g.DrawString(i, myfont, brush, CInt(ppx), CInt(ppy))
+                g.DrawString(i, myfont, brush, ppx, ppy)
             End If
             outerboundNo(i) = i
         Next i
@@ -272,7 +272,7 @@ Partial Public Class Form1
             If plotYN = 1 Then
                 ' The label is drawn at y = 10 rather than at the node's y = 0 so it stays
                 ' visible.
-                g.DrawString(CStr(ii + pseudoN1), myfont, brush, CInt(ppx), 10)
+                g.DrawString(CStr(ii + pseudoN1), myfont, brush, ppx, 10)
             End If
             outerboundNo(ii + pseudoN1) = ii + pseudoN1
         Next ii
@@ -292,7 +292,7 @@ Partial Public Class Form1
             ppy = (y(dki + tmp))
             g.FillEllipse(brush, ppx, ppy, dot, dot)
             If plotYN = 1 Then
-                g.DrawString(CStr(dki + tmp), myfont, brush, CInt(ppx), CInt(ppy))
+                g.DrawString(CStr(dki + tmp), myfont, brush, ppx, ppy)
             End If
             outerboundNo(dki + tmp) = dki + tmp
         Next dki
@@ -332,7 +332,7 @@ Partial Public Class Form1
             ppy = (y(ii + tmp))
             g.FillEllipse(brush, ppx, ppy, dot, dot)
             If plotYN = 1 Then
-                g.DrawString(CStr(ii + tmp), myfont, brush, CInt(ppx), CInt(ppy))
+                g.DrawString(CStr(ii + tmp), myfont, brush, ppx, ppy)
             End If
             outerboundNo(ii + tmp) = ii + tmp
         Next ii
@@ -407,11 +407,11 @@ Partial Public Class Form1
                         ppy = y(outerboundN + j)
                         g.FillEllipse(brush, ppx, ppy, dot, dot)
                         If plotYN = 1 Then
-                            g.DrawString(CStr(outerboundN + j), myfont, brush, CInt(ppx), CInt(ppy))
+                            g.DrawString(CStr(outerboundN + j), myfont, brush, ppx, ppy)
                         End If
                         innerboundNo(i, dki) = outerboundN + j
                     Next dki
-                    tmp += +quaydepth_dki(i + 1)
+                    tmp += quaydepth_dki(i + 1)
                 Finally
                     FileClose(2)
                 End Try
