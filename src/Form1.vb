@@ -3,10 +3,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The control fields are Nothing until InitializeComponent assigns them, so any setup that
-    ''' uses them belongs after this call.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -14,11 +10,7 @@ Partial Public Class Form1
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Finally makes MyBase.Dispose run even when disposing the component container throws, so
-        ' the form itself is still disposed.
         Try
-            ' components stays Nothing when no designer component needed a container, so it is
-            ' checked before being disposed.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
@@ -33,9 +25,6 @@ Partial Public Class Form1
     Friend WithEvents Bt_SurfaceOrBed As Button
     Friend WithEvents Button1 As Button
 
-    ''' <summary>
-    ''' No Graphics is created here, so g is Nothing until code assigns one.
-    ''' </summary>
     Public g As Graphics
     Public brush As New SolidBrush(Color.Red)
     Public pen As New Pen(Color.Black, 2)
@@ -44,10 +33,6 @@ Partial Public Class Form1
     ''' time.
     ''' </summary>
     Public myfont = New Font("Century", 8, FontStyle.Italic)
-    ''' <summary>
-    ''' In a list that ends with one As clause, every name takes that type, so xc and yc are both
-    ''' Integer.
-    ''' </summary>
     Public xc, yc As Integer
     Public crtx, crty As Integer
     Public Nx, Ny As Integer
@@ -155,18 +140,11 @@ Partial Public Class Form1
     Public Harbor, Dirname As String
     Public xc1, yc1 As Integer
     Public plusPoint As Integer
-    ''' <summary>
-    ''' Visual Basic array bounds are upper indexes, so each of these arrays has four elements, 0 to
-    ''' 3.
-    ''' </summary>
     Public mkp(3), jkp(3) As Integer
 
     Public dkiii As Integer
     Public ix1, iy1, ix2, iy2, AA, BB, CC, DD As Integer
     Public distance As Double
-    ''' <summary>
-    ''' This array also has four elements, indexes 0 to 3.
-    ''' </summary>
     Public pl(3) As Double
     Public depStart As Double
     Public dki, dkii, xi, yi As Integer
@@ -179,11 +157,6 @@ Partial Public Class Form1
     Public cutoff As Double
     Public ave As Double
 
-    ''' <summary>
-    ''' Arrays declared without bounds are Nothing until ReDim or an assignment gives them a size.
-    ''' Reading Length or an element before that throws NullReferenceException. ReDim without
-    ''' Preserve also discards earlier contents.
-    ''' </summary>
     Public x(), y(), z() As Double
 
     Public innerboundN(), outerboundNo() As Integer
