@@ -9,7 +9,7 @@ Partial Public Class Form1
         Mapname = Map.Text
         ' Must run before the drawing below, because it sets crtx, crty, the line counts and the
         ' per-line point counts.
-        Call TerrianGenData()
+        Call TerrainGenData()
 
         ' Cancel or blank input returns an empty string. Answering No continues without clearing;
         ' any value other than 1 also keeps the chart.
@@ -138,13 +138,13 @@ Partial Public Class Form1
     Private Sub Any_Click(sender As Object, e As EventArgs) Handles Any.Click
         procedure = 15
         Any.Enabled = True
-        Call TerrianGenData()
+        Call TerrainGenData()
         tb_command1.Text = "任意水深"
     End Sub
 
     Private Sub AnyDepth_2(xc As Integer, yc As Integer)
         ' The .chart and .grid files are reread on every query, so Mapname must already be set.
-        Call TerrianGenData()
+        Call TerrainGenData()
         ' 1-based cell of the pixel. For xc >= 0, xr_a stays in 0..dxGrid-1, so tx is in [0,1).
         ' Example: dxGrid=75, xc=160 gives i=3, xr_a=10, tx≈0.13. r1 runs along x on row j, r2
         ' along x on row j+1, and ty blends the two.
@@ -180,7 +180,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AnyDepth_1(xc As Integer, yc As Integer)
-        Call TerrianGenData()
+        Call TerrainGenData()
         i = xc \ dxGrid + 1
         j = yc \ dyGrid + 1
         xr_a = xc - (i - 1) * dxGrid
@@ -217,7 +217,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AnyDepth(xc As Integer, yc As Integer)
-        Call TerrianGenData()
+        Call TerrainGenData()
         ' Cleared first so the previous marker and label do not remain; the overlays are then
         ' redrawn.
         g.Clear(Me.PictureBox1.BackColor)
@@ -268,7 +268,7 @@ Partial Public Class Form1
     ''' count line followed by that many point-count lines. Only the first comma field of each line
     ''' is used, so a missing or extra line shifts every later value.
     ''' </summary>
-    Private Sub TerrianGenData()
+    Private Sub TerrainGenData()
         ' Open configure data
         fname1 = Mapname & ".chart"
         FileOpen(1, fname1, OpenMode.Input)

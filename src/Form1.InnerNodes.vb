@@ -9,7 +9,7 @@ Partial Public Class Form1
         ' Upper bound Nx*Ny exceeds the (Nx-2)*(Ny-2) nodes the loops can place.
         ReDim innerNodeNo(Nx * Ny)
         tb_command.Text = "內部網格節點"
-        Call TerrianGenData()
+        Call TerrainGenData()
 
         '載入拉線輸入之節點資料
         fname8 = Mapname & "_1.quaydepth"   'filename直接給變數(先前的須變數字)

@@ -80,7 +80,7 @@ Partial Public Class Form1
         xc = 0
         yc = 0
 
-        TerrianGenData()
+        TerrainGenData()
         Xscale = crtx / x_length
         Yscale = crty / y_length
         xkgein = (x_length) / (crtx)
@@ -172,7 +172,7 @@ Partial Public Class Form1
 
         ' Output files are named only for the water surface (1) or the sea bed (2).
         If SurfaceOrBed <> 1 And SurfaceOrBed <> 2 Then Exit Sub
-        TerrianGenData()
+        TerrainGenData()
         dot = 4
         pen.Color = Color.Black
         brush.Color = Color.Black
