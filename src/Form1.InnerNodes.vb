@@ -72,10 +72,7 @@ Partial Public Class Form1
         str = InputBox("是否顯示節點編號", "是：1 否：0", 0)
         If str = "" Or Len(Trim(str)) = 0 Then
             ' Answering No continues with Val("") = 0, i.e. no labels.
-            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") <> MsgBoxResult.Yes Then
-            Else
-                Exit Sub
-            End If
+            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then Exit Sub
         End If
         plotYN = Val(str)
         If plotYN = 1 Then
@@ -197,19 +194,13 @@ Next_kk:
         MsgBox("在內部加強節點，依序按滑鼠取得該點座標", MsgBoxStyle.ApplicationModal)
         str = InputBox("第1次鍵入加強節點？：", "是：0    不是：1", 0)
         If str = "" Or Len(Trim(str)) = 0 Then
-            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") <> MsgBoxResult.Yes Then
-            Else
-                Exit Sub
-            End If
+            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then Exit Sub
         End If
         plusPoint = Val(str)
 
         str = InputBox("是否顯示節點編號", "是：1 否：0", 0)
         If str = "" Or Len(Trim(str)) = 0 Then
-            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") <> MsgBoxResult.Yes Then
-            Else
-                Exit Sub
-            End If
+            If MsgBox("未輸入資料，是否結束？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "結束詢問") = MsgBoxResult.Yes Then Exit Sub
         End If
         plotYN = Val(str)
         If plotYN = 1 Then
